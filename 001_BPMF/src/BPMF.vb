@@ -183,14 +183,14 @@ Module BPMF
                         Directory.CreateDirectory(XMLVstup)
                         TestTisk(" Vytvoření vstupního adresáře.")
                     End If
-                    XMLVstupD = XMLVstup + IIf(Not XMLVstup.EndsWith("\"), "\", "")
+                    XMLVstupD = XMLVstup + IIf(Not XMLVstup.EndsWith(Path.DirectorySeparatorChar), Path.DirectorySeparatorChar, "")
                     XMLVstup = ""
 
                     If Not Directory.Exists(UloXml) Then
                         Directory.CreateDirectory(UloXml)
                         TestTisk(" Vytvoření výstupního adresáře.")
                     End If
-                    UloXmlD = UloXml + IIf(Not UloXml.EndsWith("\"), "\", "")
+                    UloXmlD = UloXml + IIf(Not UloXml.EndsWith(Path.DirectorySeparatorChar), Path.DirectorySeparatorChar, "")
                     ' Clearing the single-file paths sends errors raised before the first file is
                     ' processed to Výstup.xml.
                     UloXml = ""
@@ -200,7 +200,7 @@ Module BPMF
                             Directory.CreateDirectory(UloZprava)
                             TestTisk(" Vytvoření adresáře pro kopie zpráv.")
                         End If
-                        UloZpravaD = UloZprava + IIf(Not UloZpravaD.EndsWith("\"), "\", "")
+                        UloZpravaD = UloZprava + IIf(Not UloZpravaD.EndsWith(Path.DirectorySeparatorChar), Path.DirectorySeparatorChar, "")
                         UloZprava = ""
                     End If
 
