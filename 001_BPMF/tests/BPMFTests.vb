@@ -34,7 +34,7 @@ Public Class EetFixture
 End Class
 
 Public Class BPMFTests
-    Implements IClassFixture(Of EetFixture)
+    Implements IClassFixture(Of EetFixture), IDisposable
 
     Public Shared ReadOnly Bin As String = AppDomain.CurrentDomain.BaseDirectory
     Shared ReadOnly Cert As String = Path.Combine(Bin, "test.p12")
@@ -45,6 +45,10 @@ Public Class BPMFTests
 
     Public Sub New(ByVal fixture As EetFixture)
         eet = fixture
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(dir, True)
     End Sub
 
     Private Function Trzba(ByVal datTrzby As String) As String
@@ -117,12 +121,15 @@ Public Class BPMFTests
         Zapis(Path.Combine("vin", "a.xml"), Trzba(""))
         Zapis(Path.Combine("vin", "b.xml"), Trzba("2026-12-15T10:00:00+01:00"))
         Dim p As Process = Spust("-", Cert, "eet", "vin", "vout", eet.Url, "vcopy")
-        Dim konec As Date = Now.AddSeconds(60)
-        Do While Directory.GetFiles(Path.Combine(dir, "vin")).Length > 0 AndAlso Now < konec
-            Threading.Thread.Sleep(100)
-        Loop
-        Assert.False(p.HasExited)
-        File.Delete(Path.Combine(dir, "auto.mat"))
+        Try
+            Dim konec As Date = Now.AddSeconds(60)
+            Do While Directory.GetFiles(Path.Combine(dir, "vin")).Length > 0 AndAlso Now < konec
+                Threading.Thread.Sleep(100)
+            Loop
+            Assert.False(p.HasExited)
+        Finally
+            File.Delete(Path.Combine(dir, "auto.mat"))
+        End Try
         Assert.True(p.WaitForExit(10000))
         For Each soubor As String In {"a.xml", "b.xml"}
             Potvrzeno(Path.Combine("vout", soubor))

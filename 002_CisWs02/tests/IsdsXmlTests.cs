@@ -1,7 +1,9 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Text;
+using System.Text.RegularExpressions;
 using System.Xml.Linq;
 using System.Xml.Serialization;
 using CisWs02.WSDataBoxService;
@@ -99,5 +101,21 @@ public class IsdsXmlTests {
         Assert.Equal(new[] { 1, 2 }, list.dmRecords.dmRecord.Select(r => r.dmOrdinal));
         Assert.Equal("V", list.dmRecords.dmRecord[0].dmType);
         Assert.Equal("0000", list.dmStatus.dmStatusCode);
+    }
+
+    [Fact]
+    public void TheExampleWritesARequestAndPrintsADeliveryInfo() {
+        var bin = AppDomain.CurrentDomain.BaseDirectory;
+        var example = Process.Start(new ProcessStartInfo("mono", "\"" + Path.Combine(bin, "CisWs02.Example.exe") + "\" \"" + Path.Combine(bin, "delivery-info.xml") + "\"") {
+            UseShellExecute = false, RedirectStandardOutput = true,
+        });
+        var output = example.StandardOutput.ReadToEnd();
+        example.WaitForExit();
+
+        Assert.Equal(0, example.ExitCode);
+        Assert.Equal(2, Regex.Matches(output, "<dmRecipient>").Count);
+        Assert.Contains("dmID: 123456789", output);
+        Assert.Contains("dmHash algorithm: SHA-256", output);
+        Assert.Contains("EV4: Zprava byla dorucena prihlasenim.", output);
     }
 }
