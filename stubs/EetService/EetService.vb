@@ -40,7 +40,7 @@ Module EetService
     Function Odpovez(ByVal lZprava As String) As String
         Dim uuid As String = ""
         Dim doc As New XmlDocument With {.PreserveWhitespace = True}
-        Dim trzba, data As XmlElement
+        Dim trzba, data, kody As XmlElement
         Dim cert As X509Certificate2
         Dim podpis As WsuSignedXml
         Dim pkp As Byte()
@@ -49,7 +49,8 @@ Module EetService
             trzba = doc.GetElementsByTagName("Trzba", NsEet)(0)
             uuid = trzba("Hlavicka", NsEet).GetAttribute("uuid_zpravy")
             data = trzba("Data", NsEet)
-            pkp = Convert.FromBase64String(trzba("KontrolniKody", NsEet)("pkp", NsEet).InnerText)
+            kody = trzba("KontrolniKody", NsEet)
+            pkp = Convert.FromBase64String(kody("pkp", NsEet).InnerText)
             cert = New X509Certificate2(Convert.FromBase64String(doc.GetElementsByTagName("BinarySecurityToken", NsWsse)(0).InnerText))
             podpis = New WsuSignedXml(doc)
             podpis.LoadXml(doc.GetElementsByTagName("Signature", SignedXml.XmlDsigNamespaceUrl)(0))
@@ -70,7 +71,7 @@ Module EetService
         End If
 
         Dim bkp As String = Regex.Replace(BitConverter.ToString(SHA1.Create.ComputeHash(pkp)).Replace("-", "").ToLower, "(.{8})(?!$)", "$1-")
-        If trzba("KontrolniKody", NsEet)("bkp", NsEet).InnerText <> bkp Then
+        If kody("bkp", NsEet).InnerText <> bkp Then
             Return Chyba(uuid, 6, "Neplatny bezpecnostni kod poplatnika (BKP)")
         End If
 
