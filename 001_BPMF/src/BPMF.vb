@@ -111,7 +111,7 @@ Module BPMF
                 Dim lRd As StreamReader = New StreamReader("Config.txt", Encoding.Default)                          ' relativní nebo absolutní cesta
                 Dim lRead As String
                 lRead = lRd.ReadLine
-                Do
+                Do While Not lRead Is Nothing
                     Dim lPosSl As Integer = lRead.IndexOf("=")
                     ' Password values are masked before logging.
                     TestTisk(" Config.txt: " & If(lRead.ToUpper.StartsWith("PROXYPWD=") OrElse lRead.ToUpper.StartsWith("CERTPWD="), Left(lRead, lPosSl + 1) & "***", lRead))
@@ -161,7 +161,7 @@ Module BPMF
                         TestTisk(" Neznámý parametr. ")
                     End If
                     lRead = lRd.ReadLine
-                Loop While Not lRead Is Nothing
+                Loop
                 lRd.Close()
             End If
 
@@ -358,6 +358,8 @@ Module BPMF
         dataStream = response.GetResponseStream
         Dim reader As New StreamReader(dataStream)
         Dim responseFromServer As String = reader.ReadToEnd
+        reader.Close()
+        response.Close()
         TestTisk(" Odpověď.")
 
         TestTisk(" Uložení odpovědi.")
@@ -381,14 +383,14 @@ Module BPMF
     End Function
 
     ''' <summary>
-    ''' A failed write is reported into Výstup.xml instead.
+    ''' A failed write is reported into Výstup.xml instead, unless Výstup.xml itself fails.
     ''' </summary>
     Private Sub Vystup(ByRef Kam As String, ByRef Retez As String)
         Try
             File.WriteAllText(Kam, Retez)
         Catch ex As Exception
             XmlErr = XmlErr.Replace("*err*", ex.Message)
-            Vystup("Výstup.xml", XmlErr)
+            If Kam <> "Výstup.xml" Then Vystup("Výstup.xml", XmlErr)
         End Try
     End Sub
 
@@ -402,8 +404,8 @@ Module BPMF
 
     ''' <summary>
     ''' Reads the attributes of the first Data element. Fields are joined in fixed order whatever
-    ''' their order in the file. A missing field stays empty, and a read error returns what was
-    ''' collected so far.
+    ''' their order in the file. A missing field stays empty, and a read error is thrown to the
+    ''' caller.
     ''' </summary>
     Private Function GetPKPPlain(Zdroj As String) As String
         Dim dp As String = ""
@@ -462,7 +464,8 @@ Module BPMF
                 If Not oXmlDoc.MoveToNextAttribute() Then Exit Do
             Loop
         Catch ex As Exception
-
+            oXmlDoc.Close()
+            Throw
         End Try
         oXmlDoc.Close()
         Return dp & "|" & ip & "|" & ip2 & "|" & pc & "|" & dt & "|" & ct

@@ -83,6 +83,7 @@ Public Class BPMFTests
     Private Sub Bpmf(ByVal ParamArray args() As String)
         Dim p As Process = Spust(args)
         Assert.True(p.WaitForExit(60000))
+        Assert.Equal(0, p.ExitCode)
     End Sub
 
     Private Sub Potvrzeno(ByVal soubor As String)
@@ -95,6 +96,11 @@ Public Class BPMFTests
         Dim info As String = Cti("Výstup.xml")
         Assert.Contains("<Verze>BPMF 6.5", info)
         Assert.DoesNotContain("BPMFX", info)
+
+        ' Výstup.xml that can't be written is given up, not retried until the stack overflows.
+        File.Delete(Path.Combine(dir, "Výstup.xml"))
+        Directory.CreateDirectory(Path.Combine(dir, "Výstup.xml"))
+        Bpmf("-", Cert, "eet", "vstup.xml", "vystup.xml")
     End Sub
 
     <Fact>
@@ -143,6 +149,19 @@ Public Class BPMFTests
         Zapis("Config.txt", "URL=" & eet.Url & vbCrLf & "CERTPWD=eet" & vbCrLf)
         Bpmf("-", Cert, "wrong", "vstup.xml", "vystup.xml", "http://127.0.0.1:" & EetFixture.VolnyPort() & "/none/")
         Potvrzeno("vystup.xml")
+
+        ' An empty Config.txt changes nothing.
+        Zapis("Config.txt", "")
+        Bpmf("-", Cert, "eet", "vstup.xml", "vystup2.xml", eet.Url)
+        Potvrzeno("vystup2.xml")
+    End Sub
+
+    <Fact>
+    Public Sub AnUnreadableSaleDateIsReportedAndNothingIsSent()
+        Zapis("vstup.xml", Trzba("neplatne"))
+        Bpmf("-", Cert, "eet", "vstup.xml", "vystup.xml", eet.Url, "kopie.xml")
+        Assert.Contains("<Zprava Id=""1"">Conversion from string", Cti("vystup.xml"))
+        Assert.False(File.Exists(Path.Combine(dir, "kopie.xml")))
     End Sub
 
     <Fact>
