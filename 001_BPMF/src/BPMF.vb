@@ -463,11 +463,9 @@ Module BPMF
                 End Select
                 If Not oXmlDoc.MoveToNextAttribute() Then Exit Do
             Loop
-        Catch ex As Exception
+        Finally
             oXmlDoc.Close()
-            Throw
         End Try
-        oXmlDoc.Close()
         Return dp & "|" & ip & "|" & ip2 & "|" & pc & "|" & dt & "|" & ct
     End Function
 
