@@ -167,8 +167,8 @@ Module BPMF
 
             ' Automatic mode expects folders, so it rejects an input, output or copy path that
             ' exists as a file. Single-file mode rejects any of them that exists as a folder.
-            If (Automat And (Not (Not File.Exists(XMLVstup) AndAlso Not File.Exists(UloXml)) OrElse (Not String.IsNullOrEmpty(UloZprava) AndAlso File.Exists(UloZprava)))) _
-            OrElse (Not Automat And (Not (Not Directory.Exists(XMLVstup) AndAlso Not Directory.Exists(UloXml)) OrElse (Not String.IsNullOrEmpty(UloZprava) AndAlso Directory.Exists(UloZprava)))) _
+            If (Automat And (File.Exists(XMLVstup) OrElse File.Exists(UloXml) OrElse (Not String.IsNullOrEmpty(UloZprava) AndAlso File.Exists(UloZprava)))) _
+            OrElse (Not Automat And (Directory.Exists(XMLVstup) OrElse Directory.Exists(UloXml) OrElse (Not String.IsNullOrEmpty(UloZprava) AndAlso Directory.Exists(UloZprava)))) _
              Then
                 XmlErr = XmlErrConst.Replace("*err*", "Chyba v parametrech soubor/cesta")
                 Vystup("Výstup.xml", XmlErr)
