@@ -252,7 +252,7 @@ Module BPMF
                                     TestTisk(" Odstranění vstupního souboru.")
 
                                 Catch ex As Exception
-                                    Vystup(UloXml, XmlErr.Replace("*err*", RemoveAsc(ex.Message.ToString.Replace(vbCrLf, ""))))
+                                    Vystup(UloXml, XmlErr.Replace("*err*", RemoveAsc(ex.Message.Replace(vbCrLf, ""))))
                                 End Try
                             Next
                             If Not File.Exists("auto.mat") Then Exit Do
@@ -268,14 +268,14 @@ Module BPMF
                         XmlErr = XmlErr.Replace("*err*", "TimeOut")
                         Vystup(UloXml, XmlErr)
                     Else
-                        XmlErr = XmlErr.Replace("*err*", "Communication Error: " & RemoveAsc(ex.Message.ToString.Replace(vbCrLf, "")))
+                        XmlErr = XmlErr.Replace("*err*", "Communication Error: " & RemoveAsc(ex.Message.Replace(vbCrLf, "")))
                         Vystup(UloXml, XmlErr)
                     End If
 
                 Catch ex As Exception
                     ' In automatic mode this is reached only by failures outside the per-file
                     ' handler, and it ends the loop.
-                    XmlErr = XmlErr.Replace("*err*", RemoveAsc(ex.Message.ToString.Replace(vbCrLf, "")))
+                    XmlErr = XmlErr.Replace("*err*", RemoveAsc(ex.Message.Replace(vbCrLf, "")))
                     Vystup(IIf(String.IsNullOrEmpty(UloXml), "Výstup.xml", UloXml), XmlErr)
                 End Try
             End If
