@@ -345,7 +345,6 @@ Module BPMF
         If _ProxyStr <> "" Then request.Proxy = _Proxy
 
         Dim byteArray As Byte() = Encoding.UTF8.GetBytes(LineOut)
-        request.ContentType = "application/x-www-form-urlencoded"
         ' The length is the UTF-8 byte count, which differs from the string length for non-ASCII
         ' text.
         request.ContentLength = byteArray.Length
