@@ -20,7 +20,7 @@ Module BPMF
     Public _ProxyStr As String = ""
     Public _ProxyUser As String = ""
     Public _ProxyPwd As String = ""
-    Public bVysl, bData
+    Public bVysl
     Public _certb64 As String
     Public cert As X509Certificate2
     Public rsa256 As New RSACryptoServiceProvider
@@ -297,10 +297,9 @@ Module BPMF
             TestTisk(" Zpracování PKPPlain.")
         End If
 
-        bData = Encoding.UTF8.GetBytes(lData)
         ' PKP is the Base64 RSA-SHA256 signature over the UTF-8 plain text. A 2048-bit key gives
         ' 256 bytes, which is 344 characters.
-        bVysl = rsa256.SignData(bData, "SHA256")
+        bVysl = rsa256.SignData(Encoding.UTF8.GetBytes(lData), "SHA256")
         _pkp = Convert.ToBase64String(bVysl)
         TestTisk(" Výpočet PKP.")
 
