@@ -26,7 +26,7 @@ Module BPMF
     Public rsa256 As New RSACryptoServiceProvider
     Public X509 As New X509Certificate2
     Public _Proxy As WebProxy
-    Public sha1Obj As New System.Security.Cryptography.SHA1CryptoServiceProvider
+    Public sha1Obj As New SHA1CryptoServiceProvider
     ''' <summary>
     ''' Automatic mode is chosen once at start-up by an "auto.mat" file in the working directory.
     ''' The polling loop checks the file again and stops once it is removed.
