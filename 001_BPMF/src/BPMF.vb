@@ -442,13 +442,13 @@ Module BPMF
                         If String.IsNullOrEmpty(dt) Then
                             dt = _Now
                         ElseIf dt.Length < 20 Then
-                            Dim tNowD As Date = CDate(dt)
-                            Dim tNow1 As String = dt
-                            dt = tNowD.ToString("yyyy-MM-ddTHH:mm:sszzz")
-                            If tNow1 <> dt Then
+                            Dim tDatum As Date = CDate(dt)
+                            Dim tPuvodni As String = dt
+                            dt = tDatum.ToString("yyyy-MM-ddTHH:mm:sszzz")
+                            If tPuvodni <> dt Then
                                 ' The message is rewritten so the signed value and the sent value
                                 ' match.
-                                LineIn = LineIn.Replace("dat_trzby=""" & tNow1 & """", "dat_trzby=""" & dt & """")
+                                LineIn = LineIn.Replace("dat_trzby=""" & tPuvodni & """", "dat_trzby=""" & dt & """")
                                 TestTisk(" PKPPlain - dat_trzby.")
                             End If
                         End If
