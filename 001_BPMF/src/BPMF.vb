@@ -414,31 +414,31 @@ Module BPMF
         Dim ct As String = ""
         Dim pocl As Integer = 0
 
-        Dim oXmlDoc As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(Zdroj)
+        Dim oXmlReader As System.Xml.XmlTextReader = New System.Xml.XmlTextReader(Zdroj)
 
         Try
-            oXmlDoc.ReadToFollowing("Data")
-            oXmlDoc.MoveToFirstAttribute()
+            oXmlReader.ReadToFollowing("Data")
+            oXmlReader.MoveToFirstAttribute()
             Do While pocl < 6
-                Select Case oXmlDoc.Name
+                Select Case oXmlReader.Name
                     Case "dic_popl"
-                        dp = oXmlDoc.Value
+                        dp = oXmlReader.Value
                         pocl += 1
                         TestTisk(" PKPPlain - dic_popl.")
                     Case "id_provoz"
-                        ip = oXmlDoc.Value
+                        ip = oXmlReader.Value
                         pocl += 1
                         TestTisk(" PKPPlain - id_provoz.")
                     Case "id_pokl"
-                        ip2 = oXmlDoc.Value
+                        ip2 = oXmlReader.Value
                         pocl += 1
                         TestTisk(" PKPPlain - id_pokl.")
                     Case "porad_cis"
-                        pc = oXmlDoc.Value
+                        pc = oXmlReader.Value
                         pocl += 1
                         TestTisk(" PKPPlain - porad_cis.")
                     Case "dat_trzby"
-                        dt = oXmlDoc.Value
+                        dt = oXmlReader.Value
                         If String.IsNullOrEmpty(dt) Then
                             dt = _Now
                         ElseIf dt.Length < 20 Then
@@ -455,14 +455,14 @@ Module BPMF
                         pocl += 1
                         TestTisk(" PKPPlain - dat_trzby.")
                     Case "celk_trzba"
-                        ct = oXmlDoc.Value
+                        ct = oXmlReader.Value
                         pocl += 1
                         TestTisk(" PKPPlain - celk_trzba.")
                 End Select
-                If Not oXmlDoc.MoveToNextAttribute() Then Exit Do
+                If Not oXmlReader.MoveToNextAttribute() Then Exit Do
             Loop
         Finally
-            oXmlDoc.Close()
+            oXmlReader.Close()
         End Try
         Return dp & "|" & ip & "|" & ip2 & "|" & pc & "|" & dt & "|" & ct
     End Function
